@@ -73,7 +73,7 @@ Public Class BF2Rcon
     ''' <remarks>value will change when connection lost or disconnected</remarks>
     ReadOnly Property Connected()
         Get
-            Return _socket.Connected
+            Return _socket IsNot Nothing AndAlso _socket.Connected
         End Get
     End Property
 #End Region
@@ -163,12 +163,18 @@ Public Class BF2Rcon
         Dim BufferReceived(_packetSize - 1) As [Byte]
         Dim result As String = Nothing
 
-        ' Connect must have run first, because _socket is Nothing until then.
-        If _socket.Connected Then
+        ' Until Connect has run, _socket is Nothing and nothing is sent.
+        If Connected Then
             _bytesSent = _socket.Send(SendData, 0, SendData.Length, 0)
             Do
                 Array.Clear(BufferReceived, 0, BufferReceived.Length)
                 _bytesReceived = _socket.Receive(BufferReceived, 256, 0)
+                ' A read of no bytes means the server closed the connection: what came before is
+                ' the reply, and the socket is closed so that Connected turns false.
+                If _bytesReceived = 0 Then
+                    _socket.Close()
+                    Exit Do
+                End If
 
                 Dim tmp As String = Encoding.ASCII.GetString(BufferReceived, 0, _bytesReceived)
 
@@ -224,7 +230,10 @@ Public Class BF2Rcon
             _bytesReceived = _socket.Receive(_buffer, 1024, 0)
             _rconResponse &= Encoding.ASCII.GetString(_buffer, 0, _bytesReceived)
 
-            If _rconResponse.IndexOf("x04") <> (0) Then
+            ' The seed line is the last of the welcome, so the welcome is done once a newline
+            ' follows the seed marker, or when the server closes the connection.
+            Dim seedAt As Integer = _rconResponse.IndexOf("### Digest seed: ")
+            If _bytesReceived = 0 OrElse (seedAt <> -1 AndAlso _rconResponse.IndexOf(vbLf, seedAt) <> -1) Then
                 Exit Do 'stop looping, server response done.
             End If
 

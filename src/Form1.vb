@@ -205,7 +205,11 @@ Public Class Form1
     End Sub
 
     Private Sub MapRefresh()
-        ' This needs a connected _Bf2rCon; it is not checked here as it is in SendCommand.
+        ' Before any Connect there is no _Bf2rCon; say so as SendCommand does.
+        If _Bf2rCon Is Nothing Then
+            MessageBox.Show("You are not connected!")
+            Exit Sub
+        End If
         Me.lblCurrentMap.Text = _Bf2rCon.SendCommand("exec admin.currentLevel")
         Me.lblNextMap.Text = _Bf2rCon.SendCommand("exec admin.nextLevel")
 
@@ -287,7 +291,11 @@ Public Class Form1
     Private Sub RefreshUsers()
 
 
-        ' This needs a connected _Bf2rCon; it is not checked here as it is in SendCommand.
+        ' Before any Connect there is no _Bf2rCon; say so as SendCommand does.
+        If _Bf2rCon Is Nothing Then
+            MessageBox.Show("You are not connected!")
+            Exit Sub
+        End If
         Dim userListText As String = _Bf2rCon.SendCommand("exec admin.listplayers")
 
         Dim usersDataTable As New DataTable("Users")
@@ -380,6 +388,8 @@ Public Class Form1
 
     Public Function GetSelectedRows(ByVal dg As DataGrid) As ArrayList
         Dim selRows As New ArrayList
+        ' A grid that was never filled has no rows to select.
+        If dg.DataSource Is Nothing Then Return selRows
 
         Dim cm As CurrencyManager
         cm = CType(Me.BindingContext(dg.DataSource, dg.DataMember), CurrencyManager)

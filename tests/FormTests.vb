@@ -76,6 +76,8 @@ Public Class FormTests
 
     <Fact>
     Public Sub ConnectLogsInAndFillsMapsAndPlayers()
+        ' The rest of the seed arrives after the client's first read.
+        _server.WelcomePause = 800
         Connect(_server.Port, "secret")
         Assert.StartsWith("Authentication success", Results())
         Assert.Equal({"Hotfire", "Oman", "Cold_War"}, Column("dgMaps", "MapName"))
@@ -107,7 +109,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub LongReplyComesBackWhole()
+    Public Sub RepliesAreJoinedUntilTheEndByteOrTheServerCloses()
         Dim maps(39) As String
         For i As Integer = 0 To maps.Length - 1
             maps(i) = "Map" & i & " Coop 64"
@@ -119,10 +121,27 @@ Public Class FormTests
         Assert.True(reply.Length > 256)
         Assert.Contains("0: ""Map0"" Coop 64", reply)
         Assert.Contains("39: ""Map39"" Coop 64", reply)
+
+        ' A server that closes before the 0x04 byte ends the reply with what it sent.
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim cutOff As New BF2Rcon(Net.IPAddress.Loopback, CType(listener.LocalEndpoint, Net.IPEndPoint).Port, "pw")
+        Dim login As Threading.Tasks.Task(Of String) = Threading.Tasks.Task.Run(Function() cutOff.Connect())
+        Dim peer As Net.Sockets.Socket = listener.AcceptSocket()
+        peer.Send(Text.Encoding.ASCII.GetBytes("### Digest seed: 1234" & vbLf))
+        peer.Receive(New Byte(255) {})
+        peer.Send(Text.Encoding.ASCII.GetBytes("Authentication successful"))
+        peer.Shutdown(Net.Sockets.SocketShutdown.Send)
+        Assert.True(login.Wait(5000))
+        Assert.Equal("Authentication successful" & Environment.NewLine, login.Result)
+        Assert.Equal("Not Connected!" & Environment.NewLine, cutOff.SendCommand("exec admin.currentLevel"))
     End Sub
 
     <Fact>
     Public Sub PlayersRefreshAndKickSelectedRow()
+        ' Before any Connect both buttons only say so.
+        Click(1, "cmdRefreshPlayers")
+        Click(1, "cmdKick")
         Connect(_server.Port, "secret")
         _server.Players.Add(7, "Dave")
         Click(1, "cmdRefreshPlayers")
@@ -151,6 +170,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub MapsRefreshSetNextAndChange()
+        Click(2, "cmdMapRefresh")
         Connect(_server.Port, "secret")
         _server.CurrentMap = 1
         Click(2, "cmdMapRefresh")

@@ -15,6 +15,7 @@ Public Class RconServer
     Public Restarts As Integer
     Public Settings As New Dictionary(Of String, String)
     Public Said As New List(Of String)
+    Public WelcomePause As Integer
     Dim _password As String
     Dim _listener As TcpListener
 
@@ -57,8 +58,9 @@ Public Class RconServer
     End Sub
 
     ''' <summary>
-    ''' One connection: the welcome and seed in one write, then commands framed as 0x02, the text
-    ''' and a newline, each answered with a reply ended by 0x04.
+    ''' One connection: the welcome and seed in two writes split inside the seed, WelcomePause ms
+    ''' apart, then commands framed as 0x02, the text and a newline, each answered with a reply
+    ''' ended by 0x04.
     ''' </summary>
     Private Sub Serve(ByVal state As Object)
         Dim client As Socket = CType(state, Socket)
@@ -68,7 +70,10 @@ Public Class RconServer
         Dim buffer(1023) As Byte
         Dim count As Integer
 
-        client.Send(Encoding.ASCII.GetBytes("### RCON stand-in ready." & vbLf & "### Digest seed: " & seed & vbLf))
+        Dim welcome As String = "### RCON stand-in ready." & vbLf & "### Digest seed: " & seed & vbLf
+        client.Send(Encoding.ASCII.GetBytes(welcome.Substring(0, 50)))
+        Thread.Sleep(WelcomePause)
+        client.Send(Encoding.ASCII.GetBytes(welcome.Substring(50)))
         Do
             count = client.Receive(buffer)
             If count = 0 Then Exit Do
