@@ -140,7 +140,7 @@ Public Class BF2Rcon
 
         ' Success counts only when the reply begins with this text. Any other reply is replaced by
         ' a fixed message, and the server's text is discarded.
-        If result.IndexOf("Authentication success") = (0) Then
+        If result.IndexOf("Authentication success") = 0 Then
             Return result
         Else
             Return "Bad password, Cannot authenticate." & Environment.NewLine
@@ -168,7 +168,7 @@ Public Class BF2Rcon
             _bytesSent = _socket.Send(SendData, 0, SendData.Length, 0)
             Do
                 Array.Clear(BufferReceived, 0, BufferReceived.Length)
-                _bytesReceived = _socket.Receive(BufferReceived, 256, 0)
+                _bytesReceived = _socket.Receive(BufferReceived, _packetSize, 0)
                 ' A read of no bytes means the server closed the connection: what came before is
                 ' the reply, and the socket is closed so that Connected turns false.
                 If _bytesReceived = 0 Then
