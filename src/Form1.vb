@@ -90,7 +90,7 @@ Public Class Form1
         End Try
     End Sub
 
-    Private Function SendCommand(ByVal command As String)
+    Private Sub SendCommand(ByVal command As String)
         ' Every command gets "exec " prepended, so typed text must not include it. Without a live
         ' connection nothing is sent.
         If Not _Bf2rCon Is Nothing AndAlso _Bf2rCon.Connected = True Then
@@ -99,7 +99,7 @@ Public Class Form1
         Else
             MessageBox.Show("You are not connected!")
         End If
-    End Function
+    End Sub
 
 #End Region
 
