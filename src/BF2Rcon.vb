@@ -256,7 +256,7 @@ Public Class BF2Rcon
             'convert orginal string to byte data
             ByteSource = Encoding.ASCII.GetBytes(StringToCalculate)
 
-            'call the actual MD5 md5 in .NET Framework
+            'call the MD5 hash in .NET Framework
             Dim Md5CryptoMethod As New System.Security.Cryptography.MD5CryptoServiceProvider
             ByteHash = Md5CryptoMethod.ComputeHash(ByteSource)
 
